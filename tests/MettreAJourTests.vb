@@ -1,6 +1,3 @@
-Imports Microsoft.Win32
-Imports System.Windows.Forms
-
 ' Every test shares the one registry that MONO_REGISTRY_PATH points at, so they stay in one class,
 ' which xunit runs one test at a time.
 Public Class MettreAJourTests
