@@ -169,6 +169,7 @@ Public Class MettreAJour
         ' The key is opened with write access though only read, so this needs the same rights as
         ' the updates.
         LValeurCle3 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strCle3, True)
+        If LValeurCle3 Is Nothing Then Return ""     ' Pas de cle : PC inconnu
 
         LValeurDepuisLaRegistry = LValeurCle3.GetValue("Model")
         LValeurCle3.Close()     ' Fermeture de la cle
@@ -184,6 +185,7 @@ Public Class MettreAJour
         Dim strCle3 As String = "SOFTWARE\Hardware Structure"
 
         LValeurCle3 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strCle3, True)
+        If LValeurCle3 Is Nothing Then Return ""     ' Pas de cle : PC inconnu
 
         LeManufacturerPC = LValeurCle3.GetValue("Manufacturer")
         LValeurCle3.Close()     ' Fermeture de la cle

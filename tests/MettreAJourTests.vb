@@ -5,12 +5,16 @@ Public Class MettreAJourTests
     Private Const CleCF18 As String = "SOFTWARE\Panasonic\Display Rotation Tool\V4.00L10E"
     Private Const CleCF19 As String = "SOFTWARE\Panasonic\DispRot"
 
-    ' Seeds the PC's maker and model, and both rotation tool keys with 1, 1, 1.
+    ' Seeds the PC's maker and model, or removes their key when the maker is Nothing, and both
+    ' rotation tool keys with 1, 1, 1.
     Private Shared Sub Preparer(fabricant As String, modele As String)
-        Using cle = Registry.LocalMachine.CreateSubKey("SOFTWARE\Hardware Structure")
-            cle.SetValue("Manufacturer", fabricant)
-            cle.SetValue("Model", modele)
-        End Using
+        Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Hardware Structure", False)
+        If fabricant IsNot Nothing Then
+            Using cle = Registry.LocalMachine.CreateSubKey("SOFTWARE\Hardware Structure")
+                cle.SetValue("Manufacturer", fabricant)
+                cle.SetValue("Model", modele)
+            End Using
+        End If
         For Each chemin In {CleCF18, CleCF19}
             Using cle = Registry.LocalMachine.CreateSubKey(chemin)
                 For Each nom In {"ButtonAngle", "NoteMode", "TabletMode"}
@@ -84,6 +88,7 @@ Public Class MettreAJourTests
     <InlineData("Dell", "Latitude D520", "Le Fabricant est Dell et le modele : Latitude D520|Pas de modification pour ce modele de PC, quitter l'application.|")>
     <InlineData("Dell", "Latitude E6400", "")>
     <InlineData("PANASONIC", "CF-18", "Le Fabricant est inconnu PANASONIC et le modele PC aussi : CF-18|Pas de modification pour ce modele de PC, quitter l'application.|")>
+    <InlineData(Nothing, Nothing, "Le Fabricant est inconnu  et le modele PC aussi : |Pas de modification pour ce modele de PC, quitter l'application.|")>
     Public Sub OKNeModifieRienSurUnAutrePC(fabricant As String, modele As String, attendu As String)
         Preparer(fabricant, modele)
         Using fenetre As New MettreAJour()
