@@ -62,7 +62,6 @@ Public Class MettreAJour
         Dim LAncienneValeur3 As String
         Dim DescriptionTrace As String = "GetKeyFromRegistryCF18 :" & vbCr & vbLf
 
-        LValeurCle1 = Microsoft.Win32.Registry.LocalMachine
         Dim strCle1 As String = "SOFTWARE\Panasonic\Display Rotation Tool\V4.00L10E"
 
         ' Opening with write access is needed for the SetValue calls below. The key must exist
@@ -120,7 +119,6 @@ Public Class MettreAJour
         Dim LAncienneValeur3 As String
         Dim DescriptionTrace As String = "GetKeyFromRegistryCF19 :" & vbCr & vbLf
 
-        LValeurCle1 = Microsoft.Win32.Registry.LocalMachine
         Dim strCle1 As String = "SOFTWARE\Panasonic\DispRot"
 
         LValeurCle1 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strCle1, True)
@@ -163,7 +161,6 @@ Public Class MettreAJour
         Dim LValeurCle3 As Microsoft.Win32.RegistryKey
         Dim LValeurDepuisLaRegistry As String
 
-        LValeurCle3 = Microsoft.Win32.Registry.LocalMachine
         Dim strCle3 As String = "SOFTWARE\Hardware Structure"
 
         ' The key is opened with write access though only read, so this needs the same rights as
@@ -181,7 +178,6 @@ Public Class MettreAJour
     Public Function GetKeyFromRegistryManufacturerPC()
         Dim LValeurCle3 As Microsoft.Win32.RegistryKey
 
-        LValeurCle3 = Microsoft.Win32.Registry.LocalMachine
         Dim strCle3 As String = "SOFTWARE\Hardware Structure"
 
         LValeurCle3 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strCle3, True)
@@ -197,7 +193,6 @@ Public Class MettreAJour
     Public Function GetKeyFromRegistryDotNetInstall()
         Dim LValeurCle4 As Microsoft.Win32.RegistryKey
 
-        LValeurCle4 = Microsoft.Win32.Registry.LocalMachine
         Dim strCle4 As String = "SOFTWARE\Microsoft\.NETFramework\policy"
 
         LValeurCle4 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strCle4, True)
