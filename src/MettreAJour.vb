@@ -70,7 +70,7 @@ Public Class MettreAJour
 
         ' This assignment replaces the heading set at declaration, so the returned text starts
         ' with the key path.
-        DescriptionTrace = "La cle est : " & strCle1.ToString & vbCr & vbLf
+        DescriptionTrace = "La cle est : " & strCle1 & vbCr & vbLf
 
         ' GetValue returns Nothing for a missing value, which shows as an empty string in the
         ' trace.
@@ -123,7 +123,7 @@ Public Class MettreAJour
 
         LValeurCle1 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strCle1, True)
 
-        DescriptionTrace = "La cle est : " & strCle1.ToString & vbCr & vbLf
+        DescriptionTrace = "La cle est : " & strCle1 & vbCr & vbLf
 
         LAncienneValeur1 = LValeurCle1.GetValue("ButtonAngle")
         DescriptionTrace += "Avant la modif, ButtonAngle = " & LAncienneValeur1 & vbCr & vbLf
